@@ -26,6 +26,7 @@ Public Class TickleTests
     <Fact> Public Sub Tickle_FailedStatusShowsTheErrorIconUntilATickleSucceeds()
         Start()
         Dim OpenHandle As Integer = PCI_WD_DLL_Int.wdHandle
+        ' A handle the board doesn't know makes the tickle fail, as a lost board does.
         PCI_WD_DLL_Int.wdHandle = OpenHandle + 1
         Form.mnuForceTickle.PerformClick()
         Assert.Equal(32, Form.ntfyiconEUWDog.Icon.Width)
