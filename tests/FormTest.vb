@@ -26,13 +26,12 @@ Public MustInherit Class FormTest
         Return DefaultSettings.Select(Function(Line) If(Changes.FirstOrDefault(Function(C) C.Split("="c)(0) = Line.Split("="c)(0)), Line)).ToArray()
     End Function
 
-    Protected Function Start(ParamArray Settings() As String) As fclsWelroNex
+    Protected Sub Start(ParamArray Settings() As String)
         If Settings.Length > 0 Then File.WriteAllLines(SettingsFile, Settings)
         Form = New fclsWelroNex()
         Form.Show()
         Application.DoEvents()
-        Return Form
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Opens the window from the tray and accepts the board's default password.
@@ -41,6 +40,14 @@ Public MustInherit Class FormTest
         Form.mnuOpen.PerformClick()
         Form.txtboxPassword.Text = BoardPassword
         Form.btnAccept.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Moves the tickle interval slider to Seconds, as a user's scroll does.
+    ''' </summary>
+    Protected Sub MoveSlider(ByVal Seconds As Integer)
+        Form.trkbarTickleTime.Value = Seconds
+        Raise(Form.trkbarTickleTime, "OnScroll", EventArgs.Empty)
     End Sub
 
     ''' <summary>

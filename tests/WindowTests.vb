@@ -54,8 +54,7 @@ Public Class WindowTests
     <Fact> Public Sub Slider_ShowsTheIntervalThatTheTimerTakesNextPeriod()
         Start()
         Unlock()
-        Form.trkbarTickleTime.Value = 7
-        Raise(Form.trkbarTickleTime, "OnScroll", EventArgs.Empty)
+        MoveSlider(7)
         Assert.Equal("Tickle Interval = 7 Seconds", Form.lblTickleInterval.Text)
         Assert.Equal(4000, Form.Timer1.Interval)
         Raise(Form.Timer1, "OnTick", EventArgs.Empty)
@@ -77,8 +76,7 @@ Public Class WindowTests
     <Fact> Public Sub SaveUpdates_WritesTicsAndProgramNameThatTheNextStartUses()
         Start()
         Unlock()
-        Form.trkbarTickleTime.Value = 9
-        Raise(Form.trkbarTickleTime, "OnScroll", EventArgs.Empty)
+        MoveSlider(9)
         Form.txtboxProgramName.Text = "wnxwatched"
         Form.btnSaveUpdates.PerformClick()
         Assert.Equal(SettingsWith("Tics=9", "ExeFileName=wnxwatched"), File.ReadAllLines(SettingsFile))
