@@ -67,6 +67,7 @@ Public Class fclsWelroNex
             If PCI_WD_DLL_Int.wdStatus <> 0 Then 'Then PROBLEM!
                 MessageBox.Show("WelroNex program failed on COM Port#" & Wdcom, "Fatal COM Port Open Error!", MessageBoxButtons.OK)
                 Me.Close()
+                Exit Sub
             End If
         End If
 

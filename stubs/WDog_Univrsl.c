@@ -1,7 +1,8 @@
 /* Stand-in for WDog_Univrsl.dll, the driver of the watchdog board, which can't be had here.
  * It plays one board of the type given by the environment variable WDOG_STUB_TYPE (a WDogTypes
- * value, 2 = WD_TYPE_PCI where unset), counts its tickles and prints each call to standard
- * error. Only the functions that WelroNex calls are here; codes are those of PCI_WD_DLL_Int.vb. */
+ * value, 2 = WD_TYPE_PCI where unset), on the COM port given by WDOG_STUB_COM (any where unset),
+ * counts its tickles and prints each call to standard error. Only the functions that WelroNex
+ * calls are here; codes are those of PCI_WD_DLL_Int.vb. */
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -52,7 +53,8 @@ int WD_OpenEx(int *pwdHandle, int iType)
 
 int WD_ForceCom(int iCom)
 {
-    int status = (iCom >= 1 && iCom <= MAX_COM_PORT_COUNT) ? WD_OK : WD_SERIAL_NO_COMM_PORT;
+    const char *com = getenv("WDOG_STUB_COM");
+    int status = (iCom >= 1 && iCom <= MAX_COM_PORT_COUNT && (!com || atoi(com) == iCom)) ? WD_OK : WD_SERIAL_NO_COMM_PORT;
     fprintf(stderr, "WDog stub: WD_ForceCom(COM%d) -> status %d\n", iCom, status);
     return status;
 }

@@ -34,4 +34,21 @@ Public Class StartTests
         Assert.True(Form.IsDisposed)
         Assert.Equal(0, PCI_WD_DLL_Int.wdHandle)
     End Sub
+
+    <Fact> Public Sub Start_WithARefusedComPortShowsComErrorAndClosesWithoutOpeningTheBoard()
+        Dim Temp1, Temp2, Tick As Integer
+        Environment.SetEnvironmentVariable("WDOG_STUB_COM", "5")
+        Dim Boxes As List(Of String) = MessageBoxesOf(Sub()
+                                                          Try
+                                                              Start(SettingsWith("COMPort=3"))
+                                                          Catch ex As ObjectDisposedException
+                                                              ' Mono's Show goes on after the Close in Load and meets the closed form.
+                                                          Finally
+                                                              Environment.SetEnvironmentVariable("WDOG_STUB_COM", Nothing)
+                                                          End Try
+                                                      End Sub)
+        Assert.Equal({"Fatal COM Port Open Error!"}, Boxes)
+        Assert.True(Form.IsDisposed)
+        Assert.NotEqual(0, PCI_WD_DLL_Int.WD_GetTempTickle(PCI_WD_DLL_Int.wdHandle, Temp1, Temp2, Tick))
+    End Sub
 End Class
