@@ -41,8 +41,6 @@ Public Class StartTests
         Dim Boxes As List(Of String) = MessageBoxesOf(Sub()
                                                           Try
                                                               Start(SettingsWith("COMPort=3"))
-                                                          Catch ex As ObjectDisposedException
-                                                              ' Mono's Show goes on after the Close in Load and meets the closed form.
                                                           Finally
                                                               Environment.SetEnvironmentVariable("WDOG_STUB_COM", Nothing)
                                                           End Try
