@@ -84,10 +84,12 @@ Public Class fclsWelroNex
         Catch
             MessageBox.Show("WelroNex program failed. WDog_Univrsl.dll not found!", "Fatal Open Error!", MessageBoxButtons.OK)
             Me.Close()
+            Exit Sub
         End Try
         If PCI_WD_DLL_Int.wdStatus <> 0 Then 'Then PROBLEM!
             MessageBox.Show("WelroNex program failed on wdOpen or wdOpenEx", "Fatal Open Error!", MessageBoxButtons.OK)
             Me.Close()
+            Exit Sub
         End If
 
         'NOW SET UP THE SYSTEM TRAY ICON 

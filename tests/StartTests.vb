@@ -23,13 +23,7 @@ Public Class StartTests
     End Sub
 
     <Fact> Public Sub Start_WithAnotherBoardTypeShowsOpenErrorAndCloses()
-        Dim Boxes As List(Of String) = MessageBoxesOf(Sub()
-                                                          Try
-                                                              Start(SettingsWith("WDogType=3"))
-                                                          Catch ex As ObjectDisposedException
-                                                              ' Mono's Show goes on after the Close in Load and meets the closed form.
-                                                          End Try
-                                                      End Sub)
+        Dim Boxes As List(Of String) = MessageBoxesOf(Sub() Start(SettingsWith("WDogType=3")))
         Assert.Equal({"Fatal Open Error!"}, Boxes)
         Assert.True(Form.IsDisposed)
         Assert.Equal(0, PCI_WD_DLL_Int.wdHandle)
