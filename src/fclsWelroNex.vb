@@ -41,7 +41,7 @@ Public Class fclsWelroNex
         End If
     End Sub
 
-    Private Sub fclsPciWdogTickle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fclsWelroNex_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Wdn As New Integer
         Dim Wdcom As New Integer
         Wdn = 0
