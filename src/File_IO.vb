@@ -145,9 +145,8 @@ EndTry:
         Dim WriteStr As StreamWriter = New StreamWriter(WFStream)
         sReturn = False
         Try
-            ' The section name must match iniFileMainSection, or every key reads as missing.
-            WriteStr.WriteLine("[PARAMS]")
-            WriteStr.WriteLine("Version=1.0")
+            WriteStr.WriteLine("[" & iniFileMainSection & "]")
+            WriteStr.WriteLine("Version=" & FileType)
             WriteStr.WriteLine("Tics=4")
             WriteStr.WriteLine("COMPort=0")
             WriteStr.WriteLine("WDogType=0")
