@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 2: the settings file rules of File_IO, through INI_Format on a real file.
+''' The settings file rules of File_IO, through INI_Format on a real file.
 ''' </summary>
 Public Class SettingsTests
     Inherits FormTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1: the start, its branches and its failure path.
+''' The start, its branches and its failure path.
 ''' </summary>
 Public Class StartTests
     Inherits FormTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 3 and 4: the periodic and the forced tickle, and the tray icon that shows its result.
+''' The periodic and the forced tickle, and the tray icon that shows its result.
 ''' </summary>
 Public Class TickleTests
     Inherits FormTest

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 5 to 11: the window opened from the tray, its password and its settings controls.
+''' The window opened from the tray, its password and its settings controls.
 ''' </summary>
 Public Class WindowTests
     Inherits FormTest
